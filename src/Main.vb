@@ -45,15 +45,14 @@ Public Class Main
                     line = sr.ReadLine
                 Next
 
-                ' Section boundaries are exact text matches, so the file must contain "#extra" and
-                ' then "!side" for these loops to stop.
-                While line <> "#extra"
+                ' Section boundaries are exact text matches; a section also ends at the end of the file.
+                While line IsNot Nothing AndAlso line <> "#extra"
                     lstMain.Items.Add(getCardName(line))
                     line = sr.ReadLine
                 End While
                 line = sr.ReadLine
 
-                While line <> "!side"
+                While line IsNot Nothing AndAlso line <> "!side"
                     lstExtra.Items.Add(getCardName(line))
                     line = sr.ReadLine
                 End While
@@ -119,7 +118,7 @@ Public Class Main
 
                             'build arrays
                             'main
-                            While line <> "#extra"
+                            While line IsNot Nothing AndAlso line <> "#extra"
                                 Select Case getCardType(line)
                                     Case 0
                                         'Monster
@@ -138,7 +137,7 @@ Public Class Main
 
                             'extra
                             line = sr.ReadLine
-                            While line <> "!side"
+                            While line IsNot Nothing AndAlso line <> "!side"
                                 ' A card whose type is not one of the three listed here shows the
                                 ' "Extra" message and is left out of the export.
                                 Select Case getCardType(line)
@@ -238,7 +237,7 @@ Public Class Main
                             Dim arySide(0) As String
 
                             'build array for main
-                            While line <> "#extra"
+                            While line IsNot Nothing AndAlso line <> "#extra"
                                 ' Same spare-slot pattern as storeIntoArray, undone by
                                 ' reDimAndSort below.
                                 aryMain(aryMain.Length - 1) = getCardName(line)
@@ -248,7 +247,7 @@ Public Class Main
 
                             'build array for extra
                             line = sr.ReadLine
-                            While line <> "!side"
+                            While line IsNot Nothing AndAlso line <> "!side"
                                 aryExtra(aryExtra.Length - 1) = getCardName(line)
                                 ReDim Preserve aryExtra(aryExtra.Length)
                                 line = sr.ReadLine

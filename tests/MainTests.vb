@@ -119,6 +119,12 @@ Public Class MainTests
         Assert.Equal({"Alpha Monster", "Fusion Monster", "Spell Card", "Synchro Monster", "Trap Card", "Xyz Monster"}, Items("lstSide"))
         Assert.Equal({"Main: (4 cards)", "Extra (3 cards)", "Side: (6 cards)"}, {"lblMain", "lblExtra", "lblSide"}.Select(Function(n) form.Controls(n).Text))
         Assert.Equal("btnClear btnConvertTxt", Enabled())
+
+        ' A deck whose last section has no "!side" line ends at the end of the file.
+        Click("btnClear")
+        IO.File.WriteAllLines(deck, {"#created by a test", "#main", "1", "#extra", "4"})
+        Display()
+        Assert.Equal({"Beta Monster", "Fusion Monster"}, Items("lstMain").Concat(Items("lstExtra")).Concat(Items("lstSide")))
     End Sub
 
     <Fact>
@@ -138,6 +144,10 @@ Public Class MainTests
                       "Extra: (3 cards)", "      Fusion Monster", "      Synchro Monster", "      Xyz Monster",
                       "Side: (6 cards)", "      Alpha Monster", "      Fusion Monster", "      Spell Card", "      Synchro Monster",
                       "      Trap Card", "      Xyz Monster"}, IO.File.ReadAllLines("plain.txt"))
+
+        IO.File.WriteAllLines(deck, {"#created by a test", "#main", "1", "#extra", "4"})
+        Assert.Null(ConvertToTxt("short", False))
+        Assert.Equal({"Main: (1 cards)", "      Beta Monster", "Extra: (1 cards)", "      Fusion Monster", "Side: (0 cards)"}, IO.File.ReadAllLines("short.txt"))
     End Sub
 
     <Fact>
