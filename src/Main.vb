@@ -21,7 +21,7 @@ Public Class Main
         Dim openFile As New OpenFileDialog
         With openFile
             .Title = "Open .ydk file"
-            .InitialDirectory = Path.GetFullPath("cards.cdb")
+            .InitialDirectory = Path.GetDirectoryName(Path.GetFullPath("cards.cdb"))
             .Filter = "YGOPRO Deck File (*.ydk)|*.ydk*"
             .FilterIndex = 2
             .RestoreDirectory = True

@@ -10,9 +10,6 @@ Public Class MainTests
     Private ReadOnly form As New Main()
 
     Public Sub New()
-        ' Mono's file dialog opens on the Desktop folder once the folder it showed last is gone, and
-        ' then opens no file if that is missing too.
-        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         IO.Directory.CreateDirectory(folder)
         Environment.CurrentDirectory = folder
         Using con As New SQLiteConnection("Data Source=cards.cdb")
