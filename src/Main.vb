@@ -76,10 +76,12 @@ Public Class Main
                 btnClear.Enabled = True
                 btnConvertTxt.Enabled = True
             End Using
-        Catch ex As Exception
-            ' Any exception in the block, including a database error, ends here with the same
-            ' message. The lists keep any entries added before the failure.
+        Catch ex As FileNotFoundException
             MsgBox("File Not Found!", , "Error!")
+        Catch ex As Exception
+            ' Any other error, such as a database error, shows its own message. The lists keep any
+            ' entries added before the failure.
+            MsgBox(ex.Message, , "Error!")
         End Try
     End Sub
 
@@ -278,8 +280,10 @@ Public Class Main
 
                 End Using
             End If
-        Catch ex As Exception
+        Catch ex As FileNotFoundException
             MsgBox("File Not Found!", , "Error!")
+        Catch ex As Exception
+            MsgBox(ex.Message, , "Error!")
         End Try
     End Sub
 
