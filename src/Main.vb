@@ -333,22 +333,22 @@ Public Class Main
     Public Function getCardType(ByVal cardNo As String) As Integer
         'query datas database and
         'return the type of card referenced by ID
-        Dim strType As Long
+        Dim lngType As Long
         Using cmd As New SQLiteCommand(con)
             cmd.CommandText = "SELECT * FROM datas WHERE id = @id"
             cmd.Parameters.AddWithValue("@id", cardNo)
             Using sdr As SQLiteDataReader = cmd.ExecuteReader
-                ' Column 4 of datas is read by position. With no matching row, strType stays 0.
+                ' Column 4 of datas is read by position. With no matching row, lngType stays 0.
                 While sdr.Read
-                    strType = sdr.GetInt64(4)
+                    lngType = sdr.GetInt64(4)
                 End While
             End Using
         End Using
 
         ' Any type value not listed shows a message and returns 0. This includes 0 itself, which
-        ' is what strType holds when the id has no row in datas. Such a card is filed as a monster
+        ' is what lngType holds when the id has no row in datas. Such a card is filed as a monster
         ' in the main and side sections.
-        Select Case strType
+        Select Case lngType
             Case 17, 33, 129, 130, 161, 545, 1057, 2081, 4113, 4129, 16401, 2097185, 4194337 'Monsters
                 Return 0
             Case 2, 65538, 131074, 262146, 524290 'Spells
@@ -362,7 +362,7 @@ Public Class Main
             Case 8388609, 8388641 'XYZ
                 Return 5
             Case Else
-                MsgBox("Selection" & strType)
+                MsgBox("Selection" & lngType)
                 Return 0
         End Select
     End Function
