@@ -2,7 +2,6 @@ Imports System.IO
 Imports System.Data.SQLite
 
 Public Class Main
-    Inherits System.Windows.Forms.Form
     Public con As New SQLiteConnection()
     ''' <summary>
     ''' Closes the parenthesis opened by each caption, e.g. "Main: (" &amp; 40 &amp; cards gives
